@@ -1553,8 +1553,8 @@ Public Class CloudForm
 
                     For po = 1 To AppState.PointCount
                         m点列 = m点列 + 1
-                        PathData.Velocities(m点列).DeltaX = PathData.PathPoints(po).X
-                        PathData.Velocities(m点列).DeltaY = PathData.PathPoints(po).Y
+                        PathData.Velocities(m点列).DeltaX = PathData.PathPoints(po).PointX
+                        PathData.Velocities(m点列).DeltaY = PathData.PathPoints(po).PointY
                     Next po
                 Else
                     m点列 = m点列 + 1
