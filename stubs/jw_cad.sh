@@ -25,7 +25,7 @@ cd "$dir" || exit 1
 cp JWC_TEMP.txt JWC_TEMP_Copy.txt
 MONO_IOMAP=all mono App.exe
 status=$?
-if [ "$(head -n 1 JWC_TEMP.txt)" = hq ]; then
+if [ "$(head -n 1 JWC_TEMP.txt | tr -d '\r')" = hq ]; then
   echo "JW_CAD: JWC_TEMP.txt still starts with hq, nothing is drawn"
 else
   echo "JW_CAD draws:"
