@@ -94,13 +94,21 @@ Public Class Jw
 
     ''' <summary>Waits for the program and the stand-in to end, and returns what the stand-in printed.</summary>
     Public Function Finish() As String
-        Assert.True(Stand.WaitForExit(60000), "the program did not end")
+        Dim ended = Stand.WaitForExit(60000)
+        If Not ended Then X("search --name jww windowkill")
+        Assert.True(ended, "the program did not end")
         Return Output.Result
     End Function
 
     Public Function Lines(ByVal name As String) As String()
         Return File.ReadAllLines(Path.Combine(Dir, name))
     End Function
+
+    ''' <summary>Replaces a text in a data file of the folder, before the program starts.</summary>
+    Public Shared Sub Edit(ByVal folder As String, ByVal name As String, ByVal text As String, ByVal replacement As String)
+        Dim file = Path.Combine(folder, name)
+        IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace(text, replacement))
+    End Sub
 
     ''' <summary>The ci lines of JWC_TEMP.txt, each as its numbers: centre X, centre Y, radius, start and end angle.</summary>
     Public Function Arcs() As Double()()

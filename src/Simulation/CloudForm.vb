@@ -50,8 +50,8 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    ' ScaleX takes the typed value before the range check. The check only decides
-                    ' whether it is stored into the row's preset.
+                    ' ScaleX takes the typed value for the range check. A rejected value is put
+                    ' back from the row's preset.
                     AppState.ScaleX = CSng(AppState.TargetControl.Text)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
@@ -358,8 +358,9 @@ Public Class CloudForm
                 ReverseButton.Focus()
             Case "入力文字ＮＧ"
                 AppState.TargetControl.BackColor = AppState.BaseColor
-                ' A rejected value is replaced by the row's stored preset.
+                ' A rejected value is replaced by the row's stored preset, in the box and in ScaleX.
                 AppState.TargetControl.Text = CStr(PathData.FloatPoints(AppState.SelectedIndex).X)
+                AppState.ScaleX = PathData.FloatPoints(AppState.SelectedIndex).X
                 ReverseButton.Focus()
                 Beep()
             Case "入力文字確認無し"
@@ -715,12 +716,13 @@ Public Class CloudForm
             Case "入力文字ＯＫ"
                 AppState.TargetControl.BackColor = AppState.BaseColor
                 ' An accepted depth is stored as Y of the edited row. A rejected one is restored
-                ' from it.
+                ' from it, in the box and in ScaleY.
                 PathData.FloatPoints(AppState.SelectedIndex).Y = CSng(AppState.TargetControl.Text)
                 ReverseButton.Focus()
             Case "入力文字ＮＧ"
                 AppState.TargetControl.BackColor = AppState.BaseColor
                 AppState.TargetControl.Text = CStr(PathData.FloatPoints(AppState.SelectedIndex).Y)
+                AppState.ScaleY = PathData.FloatPoints(AppState.SelectedIndex).Y
                 ReverseButton.Focus()
                 Beep()
             Case "入力文字確認無し"
@@ -995,6 +997,7 @@ Public Class CloudForm
     Private Sub 仮設定対象パス設定()
         Me.CenterToScreen()
         Row3Radio.Checked = True
+        AppState.DepthCells = 3
         雲の初期化定義ファイル復元処理()
         AppState.SourceFile = "一定"
         AppState.OutputFile = "閉る"
@@ -1133,10 +1136,11 @@ Public Class CloudForm
             My.Computer.FileSystem.DeleteFile(fh雲の条件)
         End If
         原本ファイル = AppState.BasePath & "\雲の条件（原本）.dat"
-        復元ファイル = AppState.BasePath & "\雲の条件.dat"
+        復元ファイル = AppState.BasePath & "\雲の条件.DAT"
         My.Computer.FileSystem.CopyFile(原本ファイル, 復元ファイル)
         入力枠色初期化()
         雲の条件吸い上げ()
+        選択段の条件取得()
     End Sub
 
     Private Sub ExitButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitButton.Click
