@@ -15,6 +15,7 @@ Public Class SlipTests
         Jw.Edit(folder, "雲の条件.DAT", "雲ピッチ3=4", "雲ピッチ3=5")
         Dim second As New Jw(folder, "0,0 1000,0")
         second.Click(Jw.ResetAt)
+        Assert.Equal(JobTests.Presets, second.Boxes())
         second.Click(Jw.DrawAt)
         second.Finish()
         ' Row 3 of the original: pitch 4, depth 1.6, at scale 100.
