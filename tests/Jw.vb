@@ -147,9 +147,7 @@ Public Class Jw
 
     ''' <summary>Waits for the program and the stand-in to end, and returns what the stand-in printed.</summary>
     Public Function Finish() As String
-        Dim ended = Stand.WaitForExit(60000)
-        If Not ended Then X("search --name !! windowkill")
-        Assert.True(ended, "the program did not end")
+        Assert.True(Stand.WaitForExit(60000), "the program did not end")
         Return Output.Result
     End Function
 
@@ -174,11 +172,11 @@ Public Class Jw
     ''' bulges to the right of its way; a full step's sagitta is depth × scale, so its radius is
     ''' (step² / 4 + sagitta²) / (2 sagitta), and in 比例 a shorter step's radius shrinks with its chord.
     ''' </summary>
-    Public Sub AssertCloud(ByVal points As String, ByVal closed As Boolean, ByVal pitch As Double, ByVal depth As Double, ByVal scale As Double, ByVal proportional As Boolean)
+    Public Sub AssertCloud(ByVal points As String, ByVal closed As Boolean, ByVal pitch As Double, ByVal depth As Double, ByVal layerScale As Double, ByVal proportional As Boolean)
         Dim picked = points.Split(" "c).Select(Function(t) t.Split(","c).Select(AddressOf Double.Parse).ToArray()).ToList()
         If closed Then picked.Add(picked(0))
         Dim cloud As New List(Of Double()) From {picked(0)}
-        Dim stepLength = pitch * scale, sagitta = depth * scale
+        Dim stepLength = pitch * layerScale, sagitta = depth * layerScale
         For i = 1 To picked.Count - 1
             Dim p = picked(i - 1), q = picked(i), n = Math.Ceiling(Distance(p, q) / stepLength - 0.000001)
             For k = 1 To n
