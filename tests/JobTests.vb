@@ -20,7 +20,10 @@ Public Class JobTests
 
     <Fact>
     Public Sub EditedValuesInRangeAreKeptAndSaved()
-        Dim run As New Jw(Triangle)
+        ' Forty more comment lines, kept since the folder is the stored one: the file has more than 51 lines.
+        Dim folder = Jw.StoredFolder(100, 100, 3, "一定", "閉る")
+        Jw.Edit(folder, "雲の条件.DAT", """;雲の条件", String.Concat(Enumerable.Repeat(""";""" & vbCrLf, 40)) & """;雲の条件")
+        Dim run As New Jw(folder, Triangle)
         run.TypeInto(1, False, "3 a 2 Return")
         run.TypeInto(2, False, "1 Return")
         run.TypeInto(3, True, "0 period 5 5 Return")

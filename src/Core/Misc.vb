@@ -263,7 +263,7 @@ Module PathTools
         str_rc3 = ""
         str149 = ""
 
-        ' Holds at most 51 lines (indexes 0 to 50).
+        ' Room for 51 lines (indexes 0 to 50) at first; it grows for a longer file.
         Dim data(50) As String
 
         ff = FreeFile()
@@ -280,6 +280,7 @@ Module PathTools
             ' file keeps one pair of outer quotes per line.
             str149 = strLx.Replace("""", "")
 
+            If lLoopcount2 > UBound(data) Then ReDim Preserve data(lLoopcount2)
             data(lLoopcount2) = str149
             lLoopcount2 = lLoopcount2 + 1
 
