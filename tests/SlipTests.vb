@@ -1,4 +1,4 @@
-''' <summary>The three slips of the second issue, each run as it was seen; the reset test is also 規定値に戻す's job test.</summary>
+''' <summary>The slips of the second and eighth issues, each run as it was seen; the reset test is also 規定値に戻す's job test.</summary>
 Public Class SlipTests
     <Fact>
     Public Sub ResetWorksAgainOnTheNextStart()
@@ -19,11 +19,17 @@ Public Class SlipTests
     End Sub
 
     <Fact>
-    Public Sub RejectedPitchAndDepthAreNotDrawn()
+    Public Sub OnlyTheChosenRowsStoredValuesAreDrawn()
         Dim run As New Jw(JobTests.Triangle)
         run.ChooseRow(5)
+        ' Rejected: out of range, then unreadable (two points, an empty box).
         run.TypeInto(5, False, "5 0 Return")
         run.TypeInto(5, True, "0 period 5 Return")
+        run.TypeInto(5, False, "1 period period 2 Return")
+        run.TypeInto(5, True, "Return")
+        ' Values of other rows, one accepted and one rejected.
+        run.TypeInto(1, False, "3 Return")
+        run.TypeInto(2, True, "2 0 Return")
         run.Click(Jw.DrawAt)
         run.Finish()
         ' Row 5 as stored: pitch 8, depth 3.2.

@@ -50,9 +50,9 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    ' ScaleX takes the typed value for the range check. A rejected value is put
-                    ' back from the row's preset.
-                    AppState.ScaleX = CSng(AppState.TargetControl.Text)
+                    ' ScaleX takes the typed value for the range check; a text that is no number
+                    ' gives 0 and is rejected. A rejected value is put back from the row's preset.
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleX)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
             End Select
@@ -100,7 +100,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleX = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleX)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
             End Select
@@ -148,7 +148,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleX = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleX)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
             End Select
@@ -196,7 +196,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleX = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleX)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
             End Select
@@ -244,7 +244,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleX = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleX)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
             End Select
@@ -292,7 +292,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleX = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleX)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
             End Select
@@ -340,7 +340,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleX = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleX)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック1()
             End Select
@@ -358,13 +358,14 @@ Public Class CloudForm
                 ReverseButton.Focus()
             Case "入力文字ＮＧ"
                 AppState.TargetControl.BackColor = AppState.BaseColor
-                ' A rejected value is replaced by the row's stored preset, in the box and in ScaleX.
+                ' A rejected value is replaced by the row's stored preset.
                 AppState.TargetControl.Text = CStr(PathData.FloatPoints(AppState.SelectedIndex).X)
-                AppState.ScaleX = PathData.FloatPoints(AppState.SelectedIndex).X
                 ReverseButton.Focus()
                 Beep()
             Case "入力文字確認無し"
         End Select
+        ' Whichever row was edited, drawing takes the chosen row's pitch and depth.
+        選択段の条件取得()
     End Sub
 
     Private Sub 数値範囲チエック1()
@@ -415,7 +416,7 @@ Public Class CloudForm
                     e.Handled = True
                     ' Same flow as PitchBox1_KeyPress, but for the depth of row 1, checked against
                     ' the depth range.
-                    AppState.ScaleY = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleY)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック()
             End Select
@@ -463,7 +464,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleY = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleY)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック()
             End Select
@@ -511,7 +512,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleY = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleY)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック()
             End Select
@@ -559,7 +560,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleY = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleY)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック()
             End Select
@@ -607,7 +608,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleY = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleY)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック()
             End Select
@@ -655,7 +656,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleY = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleY)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック()
             End Select
@@ -703,7 +704,7 @@ Public Class CloudForm
             Select Case e.KeyChar
                 Case ChrW(13)
                     e.Handled = True
-                    AppState.ScaleY = CSng(AppState.TargetControl.Text)
+                    Single.TryParse(AppState.TargetControl.Text, AppState.ScaleY)
                     AppState.PendingMessage = "入力文字ＯＫ"
                     数値範囲チエック()
             End Select
@@ -716,17 +717,17 @@ Public Class CloudForm
             Case "入力文字ＯＫ"
                 AppState.TargetControl.BackColor = AppState.BaseColor
                 ' An accepted depth is stored as Y of the edited row. A rejected one is restored
-                ' from it, in the box and in ScaleY.
+                ' from it in the box.
                 PathData.FloatPoints(AppState.SelectedIndex).Y = CSng(AppState.TargetControl.Text)
                 ReverseButton.Focus()
             Case "入力文字ＮＧ"
                 AppState.TargetControl.BackColor = AppState.BaseColor
                 AppState.TargetControl.Text = CStr(PathData.FloatPoints(AppState.SelectedIndex).Y)
-                AppState.ScaleY = PathData.FloatPoints(AppState.SelectedIndex).Y
                 ReverseButton.Focus()
                 Beep()
             Case "入力文字確認無し"
         End Select
+        選択段の条件取得()
     End Sub
 
     Private Sub 入力枠色初期化()
