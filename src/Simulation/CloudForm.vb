@@ -860,7 +860,7 @@ Public Class CloudForm
         AppState.EndIndex = tenkazu
         ReDim Preserve PathData.Positions(AppState.EndIndex)
         '重複配置点チエック 初終一致は末尾を削除
-        If PathData.Positions(1).X = PathData.Positions(AppState.EndIndex).X AndAlso PathData.Positions(1).Y = PathData.Positions(AppState.EndIndex).Y Then
+        If AppState.EndIndex > 0 AndAlso PathData.Positions(1).X = PathData.Positions(AppState.EndIndex).X AndAlso PathData.Positions(1).Y = PathData.Positions(AppState.EndIndex).Y Then
             AppState.EndIndex = AppState.EndIndex - 1
             ReDim Preserve PathData.Positions(AppState.EndIndex)
         End If
