@@ -104,6 +104,9 @@ Public Class JobTests
     Public Sub PreviousPointsAreDrawnAndKept()
         Dim folder = Jw.NewFolder()
         Dim first As New Jw(folder, Triangle)
+        ' No drawing before in this folder, so nothing to use: the button does nothing.
+        first.Click(Jw.AssistTabAt)
+        first.Click(Jw.UsePreviousAt)
         first.Click(Jw.DrawAt)
         first.Finish()
         Dim previous = first.Lines("JWC_TEMP_前.txt")

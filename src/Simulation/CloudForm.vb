@@ -1716,6 +1716,11 @@ Public Class CloudForm
     ''' JWC_TEMP_Copy.txt when drawing.
     ''' </summary>
     Private Sub UsePreviousButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UsePreviousButton.Click
+        ' Before the first drawing in this folder there is no previous file: only a beep.
+        If Not My.Computer.FileSystem.FileExists(AppState.BasePath & "\JWC_TEMP_前.txt") Then
+            Beep()
+            Exit Sub
+        End If
         AppState.Prefix = "置き変えない"
         Dim Fnam前 As String = "JWC_TEMP_前.txt"
         作図条件読み込み処理(Fnam前)
