@@ -1717,7 +1717,7 @@ Public Class CloudForm
     ''' </summary>
     Private Sub UsePreviousButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UsePreviousButton.Click
         ' Before the first drawing in this folder there is no previous file: only a beep.
-        If Not My.Computer.FileSystem.FileExists(AppState.BasePath & "\JWC_TEMP_前.txt") Then
+        If Not My.Computer.FileSystem.FileExists(AppState.BasePath & "\" & AppState.TempFileName) Then
             Beep()
             Exit Sub
         End If
