@@ -454,7 +454,7 @@ Partial Class CloudForm
         '
         'SamplePicture
         '
-        Me.SamplePicture.Image = Global.App.Resources.ImageResources.CloudImageAlt
+        Me.SamplePicture.Image = Global.App.My.Resources.Resources.雲の絵2
         Me.SamplePicture.Location = New System.Drawing.Point(3, 3)
         Me.SamplePicture.Name = "PictureBox2"
         Me.SamplePicture.Size = New System.Drawing.Size(208, 78)
