@@ -1,7 +1,7 @@
 Namespace My
     Partial Friend Class MyApplication
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.App.Simulation.CloudForm
+            Me.MainForm = Global.App.CloudForm
         End Sub
     End Class
 End Namespace

@@ -1,4 +1,3 @@
-Namespace Simulation
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CloudForm
     Inherits System.Windows.Forms.Form
@@ -592,4 +591,3 @@ Partial Class CloudForm
     Friend WithEvents ContactBox As System.Windows.Forms.TextBox
 
 End Class
-End Namespace

@@ -1,6 +1,5 @@
 Option Explicit On
 
-Namespace Simulation
 Public Class CloudForm
 #Region "コントロール　イベントサブルーチン"
     ''' <summary>
@@ -1881,4 +1880,3 @@ Public Class CloudForm
 
     End Sub
 End Class
-End Namespace

@@ -1,4 +1,3 @@
-Namespace Simulation
 Module AppState
 #Region "パラメータ"
 
@@ -288,4 +287,3 @@ Module PathTools
     End Sub
 
 End Module
-End Namespace
