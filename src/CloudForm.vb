@@ -1495,14 +1495,14 @@ Public Class CloudForm
         sa = piSyu * AppState.Threshold
         ' The radius of the arc through both ends of a step and its depth apex. With pitch 10,
         ' depth 4 and a scale of 1: StepLength 10, sa 4, sc = √(25+16) = 6.403. The base angle is
-        ' atan(4/5) = 38.66°, so aSita = 51.34° and Tilt = 6.403/2/cos 51.34° = 5.125. This equals
+        ' atan(4/5) = 38.66°, so aSita = 51.34° and BaseRadius = 6.403/2/cos 51.34° = 5.125. This equals
         ' (h²+s²)/(2s) = (25+16)/8.
         sc = Math.Sqrt(((AppState.StepLength / 2) ^ 2) + (sa ^ 2))
         AKakudo = Math.Atan(sa / (AppState.StepLength / 2))
         Bkakudo = ((AKakudo * 180) / 3.14159)
         aSita = 90 - Bkakudo
         '原雲半径
-        AppState.Tilt = sc / 2 / Math.Cos((aSita * 3.14159) / 180)
+        AppState.BaseRadius = sc / 2 / Math.Cos((aSita * 3.14159) / 180)
         ' Room for the expanded points at indices 1 to 1000. m点列 grows by every split point.
         ReDim PathData.Velocities(1000)
         '雲には番兵が必要
@@ -1573,40 +1573,40 @@ Public Class CloudForm
             AppState.MinValue = PathData.Velocities(jk).DeltaX
             AppState.MaxValue = PathData.Velocities(jk).DeltaY
             If jk = 1 Then
-                AppState.Friction = AppState.MinValue
-                AppState.Elasticity = AppState.MaxValue
+                AppState.StepStartX = AppState.MinValue
+                AppState.StepStartY = AppState.MaxValue
             Else
-                AppState.Mass = AppState.MinValue
-                AppState.Gravity = AppState.MaxValue
-                AppState.Ratio = Math.Abs(AppState.Friction - AppState.Mass)
+                AppState.StepEndX = AppState.MinValue
+                AppState.StepEndY = AppState.MaxValue
+                AppState.ChordDeltaX = Math.Abs(AppState.StepStartX - AppState.StepEndX)
                 ' A zero X change is shifted by a whole unit, not by 1e-9. This affects only this
-                ' arc's values. The next step starts from MinValue, not from the shifted Mass.
-                If AppState.Ratio = 0 Then
-                    AppState.Mass = AppState.Mass - 1
-                    AppState.Ratio = Math.Abs(AppState.Friction - AppState.Mass)
+                ' arc's values. The next step starts from MinValue, not from the shifted StepEndX.
+                If AppState.ChordDeltaX = 0 Then
+                    AppState.StepEndX = AppState.StepEndX - 1
+                    AppState.ChordDeltaX = Math.Abs(AppState.StepStartX - AppState.StepEndX)
                 End If
-                x3 = AppState.Ratio ^ 2
-                AppState.OffsetZ = Math.Abs(AppState.Elasticity - AppState.Gravity)
-                If AppState.OffsetZ = 0 Then
-                    AppState.Gravity = AppState.Gravity - 1
-                    AppState.OffsetZ = Math.Abs(AppState.Elasticity - AppState.Gravity)
+                x3 = AppState.ChordDeltaX ^ 2
+                AppState.ChordDeltaY = Math.Abs(AppState.StepStartY - AppState.StepEndY)
+                If AppState.ChordDeltaY = 0 Then
+                    AppState.StepEndY = AppState.StepEndY - 1
+                    AppState.ChordDeltaY = Math.Abs(AppState.StepStartY - AppState.StepEndY)
                 End If
-                y3 = AppState.OffsetZ ^ 2
-                AppState.Opacity = Math.Sqrt(x3 + y3)
+                y3 = AppState.ChordDeltaY ^ 2
+                AppState.ChordLength = Math.Sqrt(x3 + y3)
                 雲準の部品作成2()
-                strss = Str(AppState.StartX) & " "
-                strsi = Str(AppState.StartY) & " "
-                strsb = Str(AppState.EndX) & " "
-                strstr = Str(AppState.EndY) & " "
-                strsu = Str(AppState.CenterX) & " "
+                strss = Str(AppState.ArcCenterX) & " "
+                strsi = Str(AppState.ArcCenterY) & " "
+                strsb = Str(AppState.ArcRadius) & " "
+                strstr = Str(AppState.StartAngle) & " "
+                strsu = Str(AppState.EndAngle) & " "
                 ' One arc command per step. The fields in order are the computed centre X and Y,
                 ' the radius, then the start and end angles in degrees.
                 AppState.UserName = "ci " & strss & strsi & strsb & strstr & strsu & "0 0"
                 PrintLine(AppState.RepeatCount, AppState.UserName)
                 ' The current point becomes the start of the next step. So consecutive points in
                 ' Velocities give one arc each, and m points give m−1 arcs.
-                AppState.Friction = AppState.MinValue
-                AppState.Elasticity = AppState.MaxValue
+                AppState.StepStartX = AppState.MinValue
+                AppState.StepStartY = AppState.MaxValue
             End If
         Next jk
     End Sub
@@ -1752,27 +1752,27 @@ Public Class CloudForm
     Private Sub 雲準の部品作成2()
         Select Case AppState.SourceFile
             Case "一定"
-                AppState.Depth = AppState.Tilt
+                AppState.StepRadius = AppState.BaseRadius
             Case "比例"
                 ' In 比例 mode the radius shrinks with the chord of this step. A 5-unit chord with
-                ' StepLength 10 gives half of Tilt. In 一定 mode every arc uses Tilt.
-                AppState.Depth = AppState.Tilt * (AppState.Opacity / AppState.StepLength)
+                ' StepLength 10 gives half of BaseRadius. In 一定 mode every arc uses BaseRadius.
+                AppState.StepRadius = AppState.BaseRadius * (AppState.ChordLength / AppState.StepLength)
         End Select
-        ' The earlier shifts make Mass never equal Friction and Gravity never equal Elasticity. So
+        ' The earlier shifts make StepEndX never equal StepStartX and StepEndY never equal StepStartY. So
         ' exactly one of the four routines runs, chosen by the step's X and Y direction.
-        If AppState.Mass < AppState.Friction Then
-            If AppState.Gravity > AppState.Elasticity Then
+        If AppState.StepEndX < AppState.StepStartX Then
+            If AppState.StepEndY > AppState.StepStartY Then
                 pps()
             End If
-            If AppState.Elasticity > AppState.Gravity Then
+            If AppState.StepStartY > AppState.StepEndY Then
                 pmps()
             End If
         Else
 
-            If AppState.Gravity > AppState.Elasticity Then
+            If AppState.StepEndY > AppState.StepStartY Then
                 pms2()
             End If
-            If AppState.Elasticity > AppState.Gravity Then
+            If AppState.StepStartY > AppState.StepEndY Then
                 pms()
             End If
         End If
@@ -1780,97 +1780,97 @@ Public Class CloudForm
 
 #Region "拡張プロシージャLevel以降"
     Private Sub pps()
-        ' Half the chord. TrailY is the chord's angle from the Y axis in degrees, since
+        ' Half the chord. ChordAngle is the chord's angle from the Y axis in degrees, since
         ' 6.28318/360 converts between radians and degrees.
-        AppState.TrailX = AppState.Opacity / 2       '↑　二等辺三角形
-        AppState.TrailY = Math.Atan(AppState.Ratio / AppState.OffsetZ) / 6.28318 * 360
-        AppState.HeadX = 90 - AppState.TrailY
+        AppState.HalfChord = AppState.ChordLength / 2       '↑　二等辺三角形
+        AppState.ChordAngle = Math.Atan(AppState.ChordDeltaX / AppState.ChordDeltaY) / 6.28318 * 360
+        AppState.ChordComplement = 90 - AppState.ChordAngle
         ' Distance from the arc centre to the chord midpoint, √(R²−h²). Abs keeps the root defined
         ' when the half chord exceeds the radius. With R 5.125 and h 5 this gives 1.125.
-        AppState.Margin = Math.Sqrt(Math.Abs(AppState.Depth ^ 2 - AppState.TrailX ^ 2))
+        AppState.CenterDistance = Math.Sqrt(Math.Abs(AppState.StepRadius ^ 2 - AppState.HalfChord ^ 2))
         ' Half the arc's central angle. The sweep written out is twice this: atan(5/1.125) =
-        ' 77.3°, so the sweep is 154.6°. When Margin is 0 the division gives infinity and atan
+        ' 77.3°, so the sweep is 154.6°. When CenterDistance is 0 the division gives infinity and atan
         ' returns 90°, a half circle.
-        AppState.HeadY = Math.Atan(AppState.TrailX / AppState.Margin) / 6.28318 * 360
-        AppState.TailX = AppState.TrailY - AppState.HeadY
-        AppState.TailY = AppState.HeadX - AppState.HeadY
-        AppState.ScaleZ = AppState.Depth * Math.Cos(AppState.TailX * 6.28318 / 360)
-        AppState.Cycle = AppState.Friction - AppState.ScaleZ
-        AppState.Phase = AppState.Depth * Math.Cos(AppState.TailY * 6.28318 / 360)
-        AppState.Period = AppState.Gravity - AppState.Phase
+        AppState.HalfSweep = Math.Atan(AppState.HalfChord / AppState.CenterDistance) / 6.28318 * 360
+        AppState.RadiusAngle = AppState.ChordAngle - AppState.HalfSweep
+        AppState.RadiusComplement = AppState.ChordComplement - AppState.HalfSweep
+        AppState.CenterOffsetX = AppState.StepRadius * Math.Cos(AppState.RadiusAngle * 6.28318 / 360)
+        AppState.CenterX = AppState.StepStartX - AppState.CenterOffsetX
+        AppState.CenterOffsetY = AppState.StepRadius * Math.Cos(AppState.RadiusComplement * 6.28318 / 360)
+        AppState.CenterY = AppState.StepEndY - AppState.CenterOffsetY
         '--------------------------------
-        AppState.StartX = AppState.Cycle
-        AppState.StartY = AppState.Period
-        AppState.EndX = AppState.Depth
-        AppState.EndY = AppState.TailX
-        ' The end angle is the start angle plus the full sweep, 2 × HeadY.
-        AppState.CenterX = AppState.TailX + AppState.HeadY * 2
+        AppState.ArcCenterX = AppState.CenterX
+        AppState.ArcCenterY = AppState.CenterY
+        AppState.ArcRadius = AppState.StepRadius
+        AppState.StartAngle = AppState.RadiusAngle
+        ' The end angle is the start angle plus the full sweep, 2 × HalfSweep.
+        AppState.EndAngle = AppState.RadiusAngle + AppState.HalfSweep * 2
         '--------------------------------
     End Sub
     Private Sub pmps()
-        AppState.TrailX = AppState.Opacity / 2       '↑　二等辺三角形
-        AppState.TrailY = Math.Atan(AppState.Ratio / AppState.OffsetZ) / 6.28318 * 360
-        AppState.HeadX = 90 - AppState.TrailY
-        AppState.Margin = Math.Sqrt(Math.Abs(AppState.Depth ^ 2 - AppState.TrailX ^ 2))
-        AppState.HeadY = Math.Atan(AppState.TrailX / AppState.Margin) / 6.28318 * 360
-        AppState.TailX = AppState.TrailY - AppState.HeadY
-        AppState.TailY = AppState.HeadX - AppState.HeadY
-        AppState.ScaleZ = AppState.Depth * Math.Cos(AppState.TailX * 6.28318 / 360)
-        AppState.Cycle = AppState.Mass + AppState.ScaleZ
-        AppState.Phase = AppState.Depth * Math.Cos(AppState.TailY * 6.28318 / 360)
-        AppState.Period = AppState.Elasticity - AppState.Phase
+        AppState.HalfChord = AppState.ChordLength / 2       '↑　二等辺三角形
+        AppState.ChordAngle = Math.Atan(AppState.ChordDeltaX / AppState.ChordDeltaY) / 6.28318 * 360
+        AppState.ChordComplement = 90 - AppState.ChordAngle
+        AppState.CenterDistance = Math.Sqrt(Math.Abs(AppState.StepRadius ^ 2 - AppState.HalfChord ^ 2))
+        AppState.HalfSweep = Math.Atan(AppState.HalfChord / AppState.CenterDistance) / 6.28318 * 360
+        AppState.RadiusAngle = AppState.ChordAngle - AppState.HalfSweep
+        AppState.RadiusComplement = AppState.ChordComplement - AppState.HalfSweep
+        AppState.CenterOffsetX = AppState.StepRadius * Math.Cos(AppState.RadiusAngle * 6.28318 / 360)
+        AppState.CenterX = AppState.StepEndX + AppState.CenterOffsetX
+        AppState.CenterOffsetY = AppState.StepRadius * Math.Cos(AppState.RadiusComplement * 6.28318 / 360)
+        AppState.CenterY = AppState.StepStartY - AppState.CenterOffsetY
         '--------------------------------
-        AppState.StartX = AppState.Cycle
-        AppState.StartY = AppState.Period
-        AppState.EndX = AppState.Depth
+        AppState.ArcCenterX = AppState.CenterX
+        AppState.ArcCenterY = AppState.CenterY
+        AppState.ArcRadius = AppState.StepRadius
         ' Same geometry as pps, with the centre placed for a step toward smaller X and smaller Y.
         ' Angles are offset by 90°.
-        AppState.EndY = 90 + AppState.TailY
-        AppState.CenterX = 90 + AppState.TailY + AppState.HeadY * 2
+        AppState.StartAngle = 90 + AppState.RadiusComplement
+        AppState.EndAngle = 90 + AppState.RadiusComplement + AppState.HalfSweep * 2
         '--------------------------------
     End Sub
     Private Sub pms()
-        AppState.TrailX = AppState.Opacity / 2       '↑　二等辺三角形
-        AppState.TrailY = Math.Atan(AppState.Ratio / AppState.OffsetZ) / 6.28318 * 360
-        AppState.HeadX = 90 - AppState.TrailY
-        AppState.Margin = Math.Sqrt(Math.Abs(AppState.Depth ^ 2 - AppState.TrailX ^ 2))
-        AppState.HeadY = Math.Atan(AppState.TrailX / AppState.Margin) / 6.28318 * 360
-        AppState.TailX = AppState.TrailY - AppState.HeadY
-        AppState.TailY = AppState.HeadX - AppState.HeadY
-        AppState.ScaleZ = AppState.Depth * Math.Cos(AppState.TailX * 6.28318 / 360)
-        AppState.Cycle = AppState.Friction + AppState.ScaleZ
-        AppState.Phase = AppState.Depth * Math.Cos(AppState.TailY * 6.28318 / 360)
-        AppState.Period = AppState.Gravity + AppState.Phase
+        AppState.HalfChord = AppState.ChordLength / 2       '↑　二等辺三角形
+        AppState.ChordAngle = Math.Atan(AppState.ChordDeltaX / AppState.ChordDeltaY) / 6.28318 * 360
+        AppState.ChordComplement = 90 - AppState.ChordAngle
+        AppState.CenterDistance = Math.Sqrt(Math.Abs(AppState.StepRadius ^ 2 - AppState.HalfChord ^ 2))
+        AppState.HalfSweep = Math.Atan(AppState.HalfChord / AppState.CenterDistance) / 6.28318 * 360
+        AppState.RadiusAngle = AppState.ChordAngle - AppState.HalfSweep
+        AppState.RadiusComplement = AppState.ChordComplement - AppState.HalfSweep
+        AppState.CenterOffsetX = AppState.StepRadius * Math.Cos(AppState.RadiusAngle * 6.28318 / 360)
+        AppState.CenterX = AppState.StepStartX + AppState.CenterOffsetX
+        AppState.CenterOffsetY = AppState.StepRadius * Math.Cos(AppState.RadiusComplement * 6.28318 / 360)
+        AppState.CenterY = AppState.StepEndY + AppState.CenterOffsetY
         '--------------------------------
-        AppState.StartX = AppState.Cycle
-        AppState.StartY = AppState.Period
-        AppState.EndX = AppState.Depth
+        AppState.ArcCenterX = AppState.CenterX
+        AppState.ArcCenterY = AppState.CenterY
+        AppState.ArcRadius = AppState.StepRadius
         ' Step toward larger X and smaller Y. Angles are offset by 180°.
-        AppState.EndY = 180 + AppState.TailX
-        AppState.CenterX = 180 + AppState.TailX + AppState.HeadY * 2
+        AppState.StartAngle = 180 + AppState.RadiusAngle
+        AppState.EndAngle = 180 + AppState.RadiusAngle + AppState.HalfSweep * 2
         '--------------------------------
     End Sub
 
     Private Sub pms2()
-        AppState.TrailX = AppState.Opacity / 2       '↑　二等辺三角形
-        AppState.TrailY = Math.Atan(AppState.Ratio / AppState.OffsetZ) / 6.28318 * 360
-        AppState.HeadX = 90 - AppState.TrailY
-        AppState.Margin = Math.Sqrt(Math.Abs(AppState.Depth ^ 2 - AppState.TrailX ^ 2))
-        AppState.HeadY = Math.Atan(AppState.TrailX / AppState.Margin) / 6.28318 * 360
-        AppState.TailX = AppState.TrailY - AppState.HeadY
-        AppState.TailY = AppState.HeadX - AppState.HeadY
-        ' This quadrant uses Sin of TailY for the X offset, where the other three use Cos of
-        ' TailX. Angles are offset by 270°.
-        AppState.ScaleZ = AppState.Depth * Math.Sin(AppState.TailY * 6.28318 / 360)
-        AppState.Cycle = AppState.Friction - AppState.ScaleZ
-        AppState.Phase = AppState.Depth * Math.Cos(AppState.TailY * 6.28318 / 360)
-        AppState.Period = AppState.Elasticity + AppState.Phase
+        AppState.HalfChord = AppState.ChordLength / 2       '↑　二等辺三角形
+        AppState.ChordAngle = Math.Atan(AppState.ChordDeltaX / AppState.ChordDeltaY) / 6.28318 * 360
+        AppState.ChordComplement = 90 - AppState.ChordAngle
+        AppState.CenterDistance = Math.Sqrt(Math.Abs(AppState.StepRadius ^ 2 - AppState.HalfChord ^ 2))
+        AppState.HalfSweep = Math.Atan(AppState.HalfChord / AppState.CenterDistance) / 6.28318 * 360
+        AppState.RadiusAngle = AppState.ChordAngle - AppState.HalfSweep
+        AppState.RadiusComplement = AppState.ChordComplement - AppState.HalfSweep
+        ' This quadrant uses Sin of RadiusComplement for the X offset, where the other three use Cos of
+        ' RadiusAngle. Angles are offset by 270°.
+        AppState.CenterOffsetX = AppState.StepRadius * Math.Sin(AppState.RadiusComplement * 6.28318 / 360)
+        AppState.CenterX = AppState.StepStartX - AppState.CenterOffsetX
+        AppState.CenterOffsetY = AppState.StepRadius * Math.Cos(AppState.RadiusComplement * 6.28318 / 360)
+        AppState.CenterY = AppState.StepStartY + AppState.CenterOffsetY
         '--------------------------------
-        AppState.StartX = AppState.Cycle
-        AppState.StartY = AppState.Period
-        AppState.EndX = AppState.Depth
-        AppState.EndY = 270 + AppState.TailY
-        AppState.CenterX = 270 + AppState.TailY + AppState.HeadY * 2
+        AppState.ArcCenterX = AppState.CenterX
+        AppState.ArcCenterY = AppState.CenterY
+        AppState.ArcRadius = AppState.StepRadius
+        AppState.StartAngle = 270 + AppState.RadiusComplement
+        AppState.EndAngle = 270 + AppState.RadiusComplement + AppState.HalfSweep * 2
         '--------------------------------
     End Sub
 #End Region

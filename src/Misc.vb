@@ -12,11 +12,11 @@ Module AppState
     Public Const TempFileName As String = "JWC_TEMP_前.txt"
 
     Public PointCount As Integer
-    Public StartX As Double
-    Public StartY As Double
-    Public EndX As Double
-    Public EndY As Double
-    Public CenterX As Double
+    Public ArcCenterX As Double
+    Public ArcCenterY As Double
+    Public ArcRadius As Double
+    Public StartAngle As Double
+    Public EndAngle As Double
     Public HorizontalDirection As String
     Public VerticalDirection As String
     Public Direction As String
@@ -67,26 +67,26 @@ Module AppState
     Public Radius As Double
     Public Width As Double
     Public Height As Double
-    Public Depth As Double
-    Public Tilt As Double
-    Public Opacity As Single
-    Public Mass As Double
-    Public Friction As Double
-    Public Gravity As Double
-    Public Elasticity As Double
-    Public TrailX As Single
-    Public TrailY As Single
-    Public HeadX As Single
-    Public HeadY As Single
-    Public TailX As Single
-    Public TailY As Single
-    Public Margin As Single
-    Public Ratio As Double
-    Public OffsetZ As Double
-    Public ScaleZ As Double
-    Public Phase As Double
-    Public Cycle As Double
-    Public Period As Double
+    Public StepRadius As Double
+    Public BaseRadius As Double
+    Public ChordLength As Single
+    Public StepEndX As Double
+    Public StepStartX As Double
+    Public StepEndY As Double
+    Public StepStartY As Double
+    Public HalfChord As Single
+    Public ChordAngle As Single
+    Public ChordComplement As Single
+    Public HalfSweep As Single
+    Public RadiusAngle As Single
+    Public RadiusComplement As Single
+    Public CenterDistance As Single
+    Public ChordDeltaX As Double
+    Public ChordDeltaY As Double
+    Public CenterOffsetX As Double
+    Public CenterOffsetY As Double
+    Public CenterX As Double
+    Public CenterY As Double
 
 #End Region
 End Module
