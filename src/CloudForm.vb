@@ -758,7 +758,7 @@ Public Class CloudForm
     Private Sub CloudForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Closing the window from its title bar takes the same restore-and-save path as the exit
         ' button.
-        If AppState.BackupFile = "終了No" Then
+        If AppState.ClosingState = "終了No" Then
             雲の条件マスク退避処理()
         End If
     End Sub
@@ -768,7 +768,7 @@ Public Class CloudForm
     ''' </summary>
     Private Sub CloudForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '閉じる処理開始処理
-        AppState.BackupFile = "終了No"
+        AppState.ClosingState = "終了No"
         ' The saved position set by 変数条件 overrides this, unless the stored path no longer matches.
         Me.CenterToScreen()
         'カレントデレクトリィ設定
@@ -920,25 +920,25 @@ Public Class CloudForm
                 ' closed, path.
                 Select Case Tcoun
                     Case 1
-                        AppState.WidthCells = CInt(KeyValue)
+                        AppState.SavedTop = CInt(KeyValue)
                     Case 2
-                        AppState.HeightCells = CInt(KeyValue)
+                        AppState.SavedLeft = CInt(KeyValue)
                     Case 3
-                        AppState.DepthCells = CInt(KeyValue)
+                        AppState.SelectedRow = CInt(KeyValue)
                     Case 4
-                        AppState.SourceFile = KeyValue
+                        AppState.RadiusMode = KeyValue
                     Case 5
-                        AppState.OutputFile = KeyValue
+                        AppState.CloudShape = KeyValue
                     Case 6
-                        AppState.Tag = KeyValue
+                        AppState.StoredPath = KeyValue
                 End Select
             End If
         Loop
         FileClose(fp変数読み込み用ファイルNo)
         ' The first value is the saved Top and the second the saved Left, so X comes from
-        ' HeightCells.
-        Me.Location = New System.Drawing.Point(AppState.HeightCells, AppState.WidthCells)
-        Select Case AppState.DepthCells
+        ' SavedLeft.
+        Me.Location = New System.Drawing.Point(AppState.SavedLeft, AppState.SavedTop)
+        Select Case AppState.SelectedRow
             Case 1
                 Row1Radio.Checked = True
             Case 2
@@ -954,17 +954,17 @@ Public Class CloudForm
             Case 7
                 Row7Radio.Checked = True
         End Select
-        AppState.ScaleX = PathData.FloatPoints(AppState.DepthCells).X
-        AppState.ScaleY = PathData.FloatPoints(AppState.DepthCells).Y
+        AppState.ScaleX = PathData.FloatPoints(AppState.SelectedRow).X
+        AppState.ScaleY = PathData.FloatPoints(AppState.SelectedRow).Y
         ' A stored path that differs from the current folder resets the position, the row, the
         ' modes and the presets to their defaults.
-        If AppState.Tag = AppState.BasePath Then
-            AppState.Tag = AppState.BasePath
+        If AppState.StoredPath = AppState.BasePath Then
+            AppState.StoredPath = AppState.BasePath
         Else
             仮設定対象パス設定()
         End If
         p確認1 = ""
-        Select Case AppState.SourceFile
+        Select Case AppState.RadiusMode
             Case "一定"
                 ConstantRadiusCheck.Checked = True
             Case "比例"
@@ -973,12 +973,12 @@ Public Class CloudForm
                 p確認1 = p確認1 & "半径は、" & _
                 "『一定』か 『比例』です。" & vbCrLf & vbCrLf
                 p確認1 = p確認1 & "現状は → " & _
-                AppState.SourceFile & vbCrLf & vbCrLf
+                AppState.RadiusMode & vbCrLf & vbCrLf
                 p確認1 = p確認1 & "予定外の条件になっています。" & vbCrLf & vbCrLf
                 MsgBox(p確認1, , "0145_半径が予想外")
         End Select
 
-        Select Case AppState.OutputFile
+        Select Case AppState.CloudShape
             Case "開く"
                 ClosedCloudCheck.Checked = False
             Case "閉る"
@@ -988,7 +988,7 @@ Public Class CloudForm
                 p確認1 = p確認1 & "雲の形状は、" & _
                 "『開く』か 『閉る』です。" & vbCrLf & vbCrLf
                 p確認1 = p確認1 & "現状は → " & _
-                AppState.OutputFile & vbCrLf & vbCrLf
+                AppState.CloudShape & vbCrLf & vbCrLf
                 p確認1 = p確認1 & "予定外の条件になっています。" & vbCrLf & vbCrLf
                 MsgBox(p確認1, , "0178_雲の形状が予想外")
         End Select
@@ -997,11 +997,11 @@ Public Class CloudForm
     Private Sub 仮設定対象パス設定()
         Me.CenterToScreen()
         Row3Radio.Checked = True
-        AppState.DepthCells = 3
+        AppState.SelectedRow = 3
         雲の初期化定義ファイル復元処理()
-        AppState.SourceFile = "一定"
-        AppState.OutputFile = "閉る"
-        AppState.Tag = AppState.BasePath
+        AppState.RadiusMode = "一定"
+        AppState.CloudShape = "閉る"
+        AppState.StoredPath = AppState.BasePath
     End Sub
 
     Private Sub 雲の条件吸い上げ()
@@ -1086,10 +1086,10 @@ Public Class CloudForm
         ReDim AppState.ReplacementValues(項目数)
         AppState.ReplacementValues(1) = CStr(Me.Top)
         AppState.ReplacementValues(2) = CStr(Me.Left)
-        AppState.ReplacementValues(3) = CStr(AppState.DepthCells)
-        AppState.ReplacementValues(4) = AppState.SourceFile
-        AppState.ReplacementValues(5) = AppState.OutputFile
-        AppState.ReplacementValues(6) = AppState.Tag
+        AppState.ReplacementValues(3) = CStr(AppState.SelectedRow)
+        AppState.ReplacementValues(4) = AppState.RadiusMode
+        AppState.ReplacementValues(5) = AppState.CloudShape
+        AppState.ReplacementValues(6) = AppState.StoredPath
         PathTools.RewriteScriptFile(項目数, fh諸条件)
         ReDim AppState.ReplacementValues(1)
     End Sub
@@ -1198,13 +1198,13 @@ Public Class CloudForm
         Select Case AppState.StatusText
             Case "起動未完了"
             Case "起動完了"
-                Select Case AppState.SourceFile
+                Select Case AppState.RadiusMode
                     Case "一定"
                         ConstantRadiusCheck.Checked = False
-                        AppState.SourceFile = "比例"
+                        AppState.RadiusMode = "比例"
                     Case "比例"
                         ConstantRadiusCheck.Checked = True
-                        AppState.SourceFile = "一定"
+                        AppState.RadiusMode = "一定"
                 End Select
         End Select
     End Sub
@@ -1216,12 +1216,12 @@ Public Class CloudForm
         Select Case AppState.StatusText
             Case "起動未完了"
             Case "起動完了"
-                Select Case AppState.OutputFile
+                Select Case AppState.CloudShape
                     Case "閉る"
-                        AppState.OutputFile = "開く"
+                        AppState.CloudShape = "開く"
                         ClosedCloudCheck.Checked = False
                     Case "開く"
-                        AppState.OutputFile = "閉る"
+                        AppState.CloudShape = "閉る"
                         ClosedCloudCheck.Checked = True
                 End Select
         End Select
@@ -1234,7 +1234,7 @@ Public Class CloudForm
     Private Sub Row1Radio_CheckedChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Row1Radio.CheckedChanged
         If AppState.StatusText = "起動完了" Then
-            AppState.DepthCells = 1
+            AppState.SelectedRow = 1
             選択段の条件取得()
         End If
     End Sub
@@ -1242,7 +1242,7 @@ Public Class CloudForm
     Private Sub Row2Radio_CheckedChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Row2Radio.CheckedChanged
         If AppState.StatusText = "起動完了" Then
-            AppState.DepthCells = 2
+            AppState.SelectedRow = 2
             選択段の条件取得()
         End If
     End Sub
@@ -1250,7 +1250,7 @@ Public Class CloudForm
     Private Sub Row3Radio_CheckedChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Row3Radio.CheckedChanged
         If AppState.StatusText = "起動完了" Then
-            AppState.DepthCells = 3
+            AppState.SelectedRow = 3
             選択段の条件取得()
         End If
     End Sub
@@ -1258,7 +1258,7 @@ Public Class CloudForm
     Private Sub Row4Radio_CheckedChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Row4Radio.CheckedChanged
         If AppState.StatusText = "起動完了" Then
-            AppState.DepthCells = 4
+            AppState.SelectedRow = 4
             選択段の条件取得()
         End If
     End Sub
@@ -1266,7 +1266,7 @@ Public Class CloudForm
     Private Sub Row5Radio_CheckedChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Row5Radio.CheckedChanged
         If AppState.StatusText = "起動完了" Then
-            AppState.DepthCells = 5
+            AppState.SelectedRow = 5
             選択段の条件取得()
         End If
     End Sub
@@ -1274,7 +1274,7 @@ Public Class CloudForm
     Private Sub Row6Radio_CheckedChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Row6Radio.CheckedChanged
         If AppState.StatusText = "起動完了" Then
-            AppState.DepthCells = 6
+            AppState.SelectedRow = 6
             選択段の条件取得()
         End If
     End Sub
@@ -1282,7 +1282,7 @@ Public Class CloudForm
     Private Sub Row7Radio_CheckedChanged(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Row7Radio.CheckedChanged
         If AppState.StatusText = "起動完了" Then
-            AppState.DepthCells = 7
+            AppState.SelectedRow = 7
             選択段の条件取得()
         End If
     End Sub
@@ -1291,8 +1291,8 @@ Public Class CloudForm
     ''' ScaleX and ScaleY are the pitch and depth used for drawing.
     ''' </summary>
     Private Sub 選択段の条件取得()
-        AppState.ScaleX = PathData.FloatPoints(AppState.DepthCells).X
-        AppState.ScaleY = PathData.FloatPoints(AppState.DepthCells).Y
+        AppState.ScaleX = PathData.FloatPoints(AppState.SelectedRow).X
+        AppState.ScaleY = PathData.FloatPoints(AppState.SelectedRow).Y
     End Sub
 
 #End Region
@@ -1506,7 +1506,7 @@ Public Class CloudForm
         ' Room for the expanded points at indices 1 to 1000. m点列 grows by every split point.
         ReDim PathData.Velocities(1000)
         '雲には番兵が必要
-        If AppState.OutputFile = "開く" Then
+        If AppState.CloudShape = "開く" Then
         Else
             ' For a closed cloud the first point is appended again, so the last arc returns to the
             ' start. EndIndex stays enlarged, since drawing always ends the program.
@@ -1652,7 +1652,7 @@ Public Class CloudForm
             終了メッセージ = 終了メッセージ & _
             "『Enter』 キーを押して変更値を確定させた後、作業を継続してください。" & vbCrLf
             終了ステータス = MsgBox(終了メッセージ, , "仮雲深さオーバー")
-            Select Case AppState.DepthCells
+            Select Case AppState.SelectedRow
                 Case 1
                     入力枠 = DepthBox1
                 Case 2
@@ -1683,7 +1683,7 @@ Public Class CloudForm
             終了メッセージ += "とりあえず御希望の雲深さを変更します。" & vbCrLf & vbCrLf
             終了メッセージ += " " & sc & " mm を →" & sb & "mm に設定します。" & vbCrLf
             終了ステータス = MsgBox(終了メッセージ, , "仮雲深さ不足")
-            Select Case AppState.DepthCells
+            Select Case AppState.SelectedRow
                 Case 1
                     入力枠 = DepthBox1
                 Case 2
@@ -1750,7 +1750,7 @@ Public Class CloudForm
     End Sub
 
     Private Sub 雲準の部品作成2()
-        Select Case AppState.SourceFile
+        Select Case AppState.RadiusMode
             Case "一定"
                 AppState.StepRadius = AppState.BaseRadius
             Case "比例"

@@ -29,18 +29,18 @@ Module AppState
     Public CurrentX As Double
     Public CurrentY As Double
     Public StatusText As String = "起動未完了"
-    Public WidthCells As Integer
-    Public HeightCells As Integer
-    Public DepthCells As Integer
-    Public SourceFile As String
-    Public OutputFile As String
-    Public BackupFile As String
+    Public SavedTop As Integer
+    Public SavedLeft As Integer
+    Public SelectedRow As Integer
+    Public RadiusMode As String
+    Public CloudShape As String
+    Public ClosingState As String
     Public PendingMessage As String = ""
     Public ScaleX As Single
     Public ScaleY As Single
     Public Label As String
     Public SelectedIndex As Integer
-    Public Tag As String
+    Public StoredPath As String
     Public Const ZoomStep As Double = 1.1
     Public Const GridSize As Integer = 32
     Public StartIndex As Integer
