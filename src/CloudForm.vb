@@ -773,8 +773,8 @@ Public Class CloudForm
         Me.CenterToScreen()
         'カレントデレクトリィ設定
         AppState.BasePath = My.Computer.FileSystem.CurrentDirectory
-        AppState.Prefix = "置き変える"
-        AppState.ProfileName = ".Net 2013_0106 版"
+        AppState.PreviousFileMode = "置き変える"
+        AppState.VersionText = ".Net 2013_0106 版"
 
         '取り扱い条件データを初期設定する処理
         雲の条件吸い上げ()
@@ -792,8 +792,8 @@ Public Class CloudForm
     Private Sub 作図条件読み込み処理(ByVal s作図条件番号読み込み用ファイル As String)
         ReDim AppState.SpeedSamples(16)
         ' Room for 150 points, at indices 1 to 150. The array is trimmed to the count read below.
-        AppState.StartIndex = 150
-        ReDim PathData.Positions(AppState.StartIndex)
+        AppState.MaxPoints = 150
+        ReDim PathData.Positions(AppState.MaxPoints)
         Dim tenkazu As Integer
         Dim fp As Integer = FreeFile()
         AppState.Caption = AppState.BasePath & "\" & s作図条件番号読み込み用ファイル
@@ -812,7 +812,7 @@ Public Class CloudForm
                 For dataL As Integer = 1 To 16
                     AppState.SpeedSamples(dataL) = CSng(teara(dataL))
                 Next
-                AppState.ZoomFactor = AppState.SpeedSamples(16)
+                AppState.LastLayerScale = AppState.SpeedSamples(16)
             End If
             If Mid(取得行データ1, 1, 2) = "lg" Then
                 ' Only the third character of the "lg" line is used, as one hex digit, 0 to F.
@@ -1090,7 +1090,7 @@ Public Class CloudForm
         AppState.ReplacementValues(4) = AppState.RadiusMode
         AppState.ReplacementValues(5) = AppState.CloudShape
         AppState.ReplacementValues(6) = AppState.StoredPath
-        PathTools.RewriteScriptFile(項目数, fh諸条件)
+        PathTools.RewriteDataFile(項目数, fh諸条件)
         ReDim AppState.ReplacementValues(1)
     End Sub
 
@@ -1111,7 +1111,7 @@ Public Class CloudForm
             番号 = 番号 + 1
             AppState.ReplacementValues(番号) = CStr(PathData.FloatPoints(iDepth).Y)
         Next
-        PathTools.RewriteScriptFile(項目数, fh雲の条件)
+        PathTools.RewriteDataFile(項目数, fh雲の条件)
         ReDim AppState.ReplacementValues(1)
     End Sub
 
@@ -1300,12 +1300,12 @@ Public Class CloudForm
 #Region "雲には順序が必要"
 
     Private Sub ReverseButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReverseButton.Click
-        AppState.Title = "逆方向"
+        AppState.DrawDirection = "逆方向"
         雲すけ作図()
     End Sub
 
     Private Sub DrawButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DrawButton.Click
-        AppState.Title = "正方向"
+        AppState.DrawDirection = "正方向"
         雲すけ作図()
     End Sub
 
@@ -1314,7 +1314,7 @@ Public Class CloudForm
         Dim iKeikaiKaisu As Integer
         Dim sb As Integer
         ' An ＮＧ from the depth check stops here, before any file is copied or written.
-        Select Case AppState.Description
+        Select Case AppState.DepthCheck
             Case "ＮＧ"
                 Beep()
                 Exit Sub
@@ -1322,22 +1322,22 @@ Public Class CloudForm
         End Select
         ' The default "置き変える" saves the current exchange file as JWC_TEMP_前.txt for the next run.
         ' After "use previous" it is skipped, so the earlier file stays.
-        Select Case AppState.Prefix
+        Select Case AppState.PreviousFileMode
             Case "置き変えない"
             Case "置き変える"
                 Tempコピー前()
         End Select
-        Select Case AppState.Title
+        Select Case AppState.DrawDirection
             Case "正方向"
             Case "逆方向"
                 ' The point order is reversed so every arc bulges to the other side. This must
                 ' happen before 作図ファイル書き出し, which draws in point order.
-                ReDim PathData.Anchors(AppState.EndIndex)
+                ReDim PathData.ReversedPositions(AppState.EndIndex)
                 For iKeikaiKaisu = 1 To AppState.EndIndex
-                    PathData.Anchors(AppState.EndIndex + 1 - iKeikaiKaisu) = PathData.Positions(iKeikaiKaisu)
+                    PathData.ReversedPositions(AppState.EndIndex + 1 - iKeikaiKaisu) = PathData.Positions(iKeikaiKaisu)
                 Next
                 For sb = 1 To AppState.EndIndex
-                    PathData.Positions(sb) = PathData.Anchors(sb)
+                    PathData.Positions(sb) = PathData.ReversedPositions(sb)
                 Next
             Case Else
                 Stop
@@ -1360,7 +1360,7 @@ Public Class CloudForm
         PrintLine(AppState.RepeatCount, AppState.UserName)
         AppState.UserName = "cn " & Chr(34) & "$<ＭＳ ゴシック>  " 'フォントの指定
         PrintLine(AppState.RepeatCount, AppState.UserName)
-        AppState.UserName = "h#---  ｊｗｗ雲すけ  (" & AppState.ProfileName & ")  by T.Yamada ---"
+        AppState.UserName = "h#---  ｊｗｗ雲すけ  (" & AppState.VersionText & ")  by T.Yamada ---"
         PrintLine(AppState.RepeatCount, AppState.UserName)
         FileClose(AppState.RepeatCount)
         ' This file is overwritten on every run with the time of the run.
@@ -1425,8 +1425,8 @@ Public Class CloudForm
                 Data = Split(LineData1, " ")
                 DataA = Data(0)
                 DataB = Data(1)
-                AppState.ColorIndex = Val(Data(2))
-                AppState.Generation = Val(Data(3))
+                AppState.LastPointX = Val(Data(2))
+                AppState.LastPointY = Val(Data(3))
                 UBi = UBound(Data)
             End If
             If Mid(LineData1, 1, 2) = "hs" Then
@@ -1616,7 +1616,7 @@ Public Class CloudForm
 #Region "雲の深さチエック"
 
     Private Sub 雲の深さチエック1()
-        AppState.Description = "ＯＫ"
+        AppState.DepthCheck = "ＯＫ"
         Dim 終了ステータス As MsgBoxResult
         Dim 終了メッセージ As String
         Dim sb As String
@@ -1632,15 +1632,15 @@ Public Class CloudForm
         ' Depth limit = 49.5% of pitch. At 50% the sagitta equals the half step and the arc
         ' becomes a half circle; deeper arcs would exceed it. For pitch 10 the limit is 4.95, and
         ' the proposed value is truncated to one decimal, 4.9.
-        AppState.Brightness = CSng(雲ピッチ * (Val(sN) / 100))
-        sc雲ピッチ = AppState.Brightness
+        AppState.DepthLimit = CSng(雲ピッチ * (Val(sN) / 100))
+        sc雲ピッチ = AppState.DepthLimit
         sc雲ピッチ = Int(sc雲ピッチ * 10) / 10
         sb = Str(sc雲ピッチ)
         終了メッセージ = ""
         入力枠 = Me.DepthBox1
         ' The proposed value is only put into the row's depth box. It is stored only when the user
         ' presses Enter there, so drawing is stopped with ＮＧ.
-        If 雲深さ > AppState.Brightness Then
+        If 雲深さ > AppState.DepthLimit Then
             Beep()
             終了メッセージ = 終了メッセージ & "雲の深さは、" & _
             "雲のピッチの " & sa & "％ 以下にして下さい。"
@@ -1671,7 +1671,7 @@ Public Class CloudForm
             入力枠.Text = CStr(sc雲ピッチ)
             入力枠.BackColor = AppState.HighlightColor
             入力枠.Focus()
-            AppState.Description = "ＮＧ"
+            AppState.DepthCheck = "ＮＧ"
         End If
         終了メッセージ = ""
         ' A depth of 0.1 or less is also rejected. It is given the same pitch-based proposal. Both
@@ -1702,7 +1702,7 @@ Public Class CloudForm
             入力枠.Text = CStr(sc雲ピッチ)
             入力枠.BackColor = AppState.HighlightColor
             入力枠.Focus()
-            AppState.Description = "ＮＧ"
+            AppState.DepthCheck = "ＮＧ"
         End If
 
     End Sub
@@ -1716,11 +1716,11 @@ Public Class CloudForm
     ''' </summary>
     Private Sub UsePreviousButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UsePreviousButton.Click
         ' Before the first drawing in this folder there is no previous file: only a beep.
-        If Not My.Computer.FileSystem.FileExists(AppState.BasePath & "\" & AppState.TempFileName) Then
+        If Not My.Computer.FileSystem.FileExists(AppState.BasePath & "\" & AppState.PreviousFileName) Then
             Beep()
             Exit Sub
         End If
-        AppState.Prefix = "置き変えない"
+        AppState.PreviousFileMode = "置き変えない"
         Dim Fnam前 As String = "JWC_TEMP_前.txt"
         作図条件読み込み処理(Fnam前)
     End Sub

@@ -9,7 +9,7 @@ Module AppState
     Public BaseColor As Color = Color.White
 
     Public Const TempCopyFileName As String = "JWC_TEMP_Copy.txt"
-    Public Const TempFileName As String = "JWC_TEMP_前.txt"
+    Public Const PreviousFileName As String = "JWC_TEMP_前.txt"
 
     Public PointCount As Integer
     Public ArcCenterX As Double
@@ -43,26 +43,26 @@ Module AppState
     Public StoredPath As String
     Public Const ZoomStep As Double = 1.1
     Public Const GridSize As Integer = 32
-    Public StartIndex As Integer
+    Public MaxPoints As Integer
     Public EndIndex As Integer
     Public SpeedSamples() As Single
-    Public ZoomFactor As Single = 0.0F
+    Public LastLayerScale As Single = 0.0F
     Public Notes As String
     Public Threshold As Single
     Public MinValue As Double
     Public MaxValue As Double
-    Public Title As String
-    Public Description As String
-    Public Prefix As String
+    Public DrawDirection As String
+    Public DepthCheck As String
+    Public PreviousFileMode As String
     Public LineTexts() As String
     Public RepeatCount As Integer
-    Public ColorIndex As Integer
-    Public Generation As Integer
+    Public LastPointX As Integer
+    Public LastPointY As Integer
     Public Const PiValue As Double = 3.14159
     Public UserName As String
-    Public ProfileName As String
+    Public VersionText As String
     Public Caption As String
-    Public Brightness As Single
+    Public DepthLimit As Single
     Public Angle As Double
     Public Radius As Double
     Public Width As Double
@@ -95,7 +95,7 @@ Module PathData
 
     Public FloatPoints() As FloatPoint
     Public Positions() As Coordinate
-    Public Anchors() As Coordinate
+    Public ReversedPositions() As Coordinate
     Public Velocities() As Offset
     Public PathPoints() As PathPoint
 
@@ -129,7 +129,7 @@ Module PathTools
     ''' Rewrites the script file in place: each line not starting with ";" keeps its text through
     ''' the first "=" and gets the next entry of ReplacementValues as its value.
     ''' </summary>
-    Public Sub RewriteScriptFile(ByVal target As Object, ByVal filePath As Object)
+    Public Sub RewriteDataFile(ByVal itemCount As Object, ByVal filePath As Object)
 
         Dim strLx As String
         Dim lLoopcount4 As Integer
