@@ -369,7 +369,7 @@ Public Class CloudForm
 
     Private Sub 数値範囲チエック1()
         'ピッチ
-        If 1.1 <= AppState.ScaleX And AppState.ScaleX <= 32 Then
+        If AppState.MinPitch <= AppState.ScaleX And AppState.ScaleX <= AppState.MaxPitch Then
             AppState.PendingMessage = "入力文字ＯＫ"
         Else
             AppState.PendingMessage = "入力文字ＮＧ"
@@ -1499,10 +1499,10 @@ Public Class CloudForm
         ' (h²+s²)/(2s) = (25+16)/8.
         sc = Math.Sqrt(((AppState.StepLength / 2) ^ 2) + (sa ^ 2))
         AKakudo = Math.Atan(sa / (AppState.StepLength / 2))
-        Bkakudo = ((AKakudo * 180) / 3.14159)
+        Bkakudo = ((AKakudo * 180) / AppState.PiValue)
         aSita = 90 - Bkakudo
         '原雲半径
-        AppState.BaseRadius = sc / 2 / Math.Cos((aSita * 3.14159) / 180)
+        AppState.BaseRadius = sc / 2 / Math.Cos((aSita * AppState.PiValue) / 180)
         ' Room for the expanded points at indices 1 to 1000. m点列 grows by every split point.
         ReDim PathData.Velocities(1000)
         '雲には番兵が必要

@@ -41,8 +41,8 @@ Module AppState
     Public Label As String
     Public SelectedIndex As Integer
     Public StoredPath As String
-    Public Const ZoomStep As Double = 1.1
-    Public Const GridSize As Integer = 32
+    Public Const MinPitch As Double = 1.1
+    Public Const MaxPitch As Integer = 32
     Public MaxPoints As Integer
     Public EndIndex As Integer
     Public SpeedSamples() As Single
