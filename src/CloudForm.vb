@@ -1721,7 +1721,7 @@ Public Class CloudForm
             Exit Sub
         End If
         AppState.PreviousFileMode = "置き変えない"
-        Dim Fnam前 As String = "JWC_TEMP_前.txt"
+        Dim Fnam前 As String = AppState.PreviousFileName
         作図条件読み込み処理(Fnam前)
     End Sub
 
